@@ -209,13 +209,13 @@ Public Class frmscrapping
         F_Path = Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Amazon Product Scraper\Status"
         If Not Directory.Exists(F_Path) Then Directory.CreateDirectory(F_Path)
         GeneralCrawlingVariable._statusFileName = F_Path & "\status.txt"
-        If Not File.Exists(GeneralCrawlingVariable._statusFileName) Then File.Create(GeneralCrawlingVariable._statusFileName)
+        If Not File.Exists(GeneralCrawlingVariable._statusFileName) Then File.Create(GeneralCrawlingVariable._statusFileName).Close()
         GeneralCrawlingVariable._pageFileName = F_Path & "\page.txt"
-        If Not File.Exists(GeneralCrawlingVariable._pageFileName) Then File.Create(GeneralCrawlingVariable._pageFileName)
+        If Not File.Exists(GeneralCrawlingVariable._pageFileName) Then File.Create(GeneralCrawlingVariable._pageFileName).Close()
         GeneralCrawlingVariable._ApplicationProcessStatusFileName = F_Path & "\ApplicationProcessStatus.txt"
-        If Not File.Exists(GeneralCrawlingVariable._ApplicationProcessStatusFileName) Then File.Create(GeneralCrawlingVariable._ApplicationProcessStatusFileName)
+        If Not File.Exists(GeneralCrawlingVariable._ApplicationProcessStatusFileName) Then File.Create(GeneralCrawlingVariable._ApplicationProcessStatusFileName).Close()
         GeneralCrawlingVariable._ProcessURLFileName = F_Path & "\ProcessURL.txt"
-        If Not File.Exists(GeneralCrawlingVariable._ProcessURLFileName) Then File.Create(GeneralCrawlingVariable._ProcessURLFileName)
+        If Not File.Exists(GeneralCrawlingVariable._ProcessURLFileName) Then File.Create(GeneralCrawlingVariable._ProcessURLFileName).Close()
 
         ' The settings XML sits in the Status folder. It is written only when missing, so existing
         ' settings are kept.
