@@ -30,6 +30,7 @@ Public Class frmscrapping
     Dim strProcessUrl As String
     Dim strProcessUrlCount As String
     Dim dttemp As New DataTable
+    Dim thrScraping As Thread
 
     Public Sub New()
         InitializeComponent()
@@ -95,6 +96,65 @@ Public Class frmscrapping
 
         Me.ViewMessage("Stop Scrapping Process and its take some time to stop all Runing Scrapping Process")
         GeneralCrawlingVariable.setStatus_processurl("Stop Scrapping Process and its take some time to stop all Runing Scrapping Process.")
+    End Sub
+
+    ''' <summary>
+    ''' Runs the crawl for the keywords loaded from the input file and those typed in txtkeywords, in
+    ''' the picked category, on its own thread. timer1 shows its progress and ends the run.
+    ''' </summary>
+    Private Sub btnstartkeyword_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        For Each strKeyword As String In Me.txtkeywords.Text.Split(";")
+            strKeyword = strKeyword.Trim
+            If strKeyword <> "" AndAlso Not GeneralCrawlingVariable.arrTotalProcessedKeyword.Contains(strKeyword) Then
+                GeneralCrawlingVariable.arrTotalProcessedKeyword.Add(strKeyword)
+                If Not Me.lstTotalKeyword.Items.Contains(strKeyword) Then Me.lstTotalKeyword.Items.Add(strKeyword)
+            End If
+        Next
+        Me.lblkeywordtotal.Text = GeneralCrawlingVariable.arrTotalProcessedKeyword.Count.ToString
+
+        ' With no category picked the search runs over All Departments, index 0.
+        GeneralCrawlingVariable._selectedIndex = Math.Max(Me.cmbCategory.SelectedIndex, 0)
+        GeneralCrawlingVariable._selectedCategory = Me.cmbCategory.Text
+
+        ' timer1 enables Pause and Stop once _bolResShow is set.
+        GeneralCrawlingVariable._bolResShow = True
+        datstarttime = Date.Now
+        Me.btnresume.Text = "Pause"
+        Me.timer1.Enabled = True
+        Me.btnstartkeyword.Enabled = False
+        Me.btnbrowse.Enabled = False
+        Me.btnbrowsefile.Enabled = False
+        Me.btnsetting.Enabled = False
+        Me.btnGetCategory.Enabled = False
+        Me.cmbCategory.Enabled = False
+        Me.StartScraping("btnstartkeyword")
+    End Sub
+
+    ''' <summary>
+    ''' Pause asks the crawl to stop and saves its "keyword,row" point; Resume runs it again from there.
+    ''' </summary>
+    Private Sub btnresume_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If Me.btnresume.Text = "Pause" Then
+            GeneralCrawlingVariable.isStopped = True
+            GeneralCrawlingVariable.setStatus(GeneralCrawlingVariable.strProcessCounter)
+            Me.btnresume.Text = "Resume"
+        Else
+            Me.btnresume.Text = "Pause"
+            Me.StartScraping("btnresume")
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' mainScraping reads the button text to tell a fresh start from a resume. The thread of the run
+    ''' before is waited for while isStopped still holds, so two crawls never run at once.
+    ''' </summary>
+    Private Sub StartScraping(ByVal strButtonText As String)
+        If thrScraping IsNot Nothing Then thrScraping.Join()
+        GeneralCrawlingVariable.strProcessbutttontext = strButtonText
+        GeneralCrawlingVariable.isStopped = False
+        thrScraping = New Thread(AddressOf ObjAmazon.mainScraping)
+        thrScraping.Name = "mainScraping"
+        thrScraping.Start()
     End Sub
 
     Public Sub FillKeywordData()
@@ -360,8 +420,8 @@ Public Class frmscrapping
 
                 If Not String.IsNullOrEmpty(strApplicatiopstatusurl) Then
                     Me.strProcessUrl = strApplicatiopstatusurl
-                    ' Completion is detected by an exact substring match on this text. The Exit
-                    ' Sub returns before the record queue below is drained on this tick.
+                    ' Completion is detected by an exact substring match on this text. The record
+                    ' queue below is still drained on this tick, so the last rows reach the grid.
                     If strProcessUrl.Contains("All Keywords Process Completed SuccessFully.") = True Then
                         Me.timer1.Enabled = False
                         Me.lblprocesskeyword.Text = "0"
@@ -369,6 +429,8 @@ Public Class frmscrapping
                         Me.btnStop.Enabled = False
                         Me.btnresume.Enabled = False
                         Me.btnbrowse.Enabled = True
+                        Me.btnbrowsefile.Enabled = True
+                        Me.btnGetCategory.Enabled = True
                         btnsetting.Enabled = True
                         Me.cmbCategory.Enabled = True
                         Me.lblprocesskeyword.Text = "0"
@@ -381,7 +443,6 @@ Public Class frmscrapping
                         GeneralCrawlingVariable._intUrlCount = 0
                         GeneralCrawlingVariable._IntPageCounter = 0
                         txtLog.Text = "All Keywords Process Completed SuccessFully."
-                        Exit Sub
                     Else
                         txtLog.Text = strProcessUrl
                     End If
