@@ -47,8 +47,8 @@ Public Class GeneralCrawlingMethods
       
         Dim strProxyisCheck As String = ""
         Dim strDelay As String = ""
-        Dim strUsername As String
-        Dim strPasswordProxy As String
+        Dim strUsername As String = SettingsTransfer.ProxyUserName
+        Dim strPasswordProxy As String = SettingsTransfer.ProxyPassword
         Dim intDelay As Integer = 0
         strDelay = SettingsTransfer.strDelay
         ' The delay setting is in seconds, for example "3" gives 3000 ms. It is applied once per
@@ -59,7 +59,7 @@ Public Class GeneralCrawlingMethods
             intDelay = intDelay * 1000
             Thread.Sleep(intDelay)
         End If
-        strProxyisCheck = ""
+        strProxyisCheck = SettingsTransfer.ProxyFilePath
 
         If Not String.IsNullOrEmpty(strProxyisCheck) Then
 
@@ -77,7 +77,7 @@ Public Class GeneralCrawlingMethods
                     If Not String.IsNullOrEmpty(strPasswordProxy) And Not String.IsNullOrEmpty(strUsername) Then
                         strPasswordProxy = strPasswordProxy
                         strUsername = strUsername
-                        pro.Credentials = New NetworkCredential(strPasswordProxy, strUsername)
+                        pro.Credentials = New NetworkCredential(strUsername, strPasswordProxy)
                     End If
                     rstreq = HttpWebRequest.Create(strurl)
 
