@@ -86,6 +86,7 @@ Public Class GeneralCrawlingMethods
 
                     rdr = New StreamReader(rstres.GetResponseStream)
                     strhtml = rdr.ReadToEnd()
+                    rstres.Close()
                     Return strhtml
 
 
@@ -117,6 +118,8 @@ Public Class GeneralCrawlingMethods
                    
                     rdr = New StreamReader(rstres.GetResponseStream)
                     strhtml = rdr.ReadToEnd()
+                    ' Closing the response frees its connection for the next request.
+                    rstres.Close()
                     rstreq = Nothing
                     rstres = Nothing
                     rdr = Nothing
