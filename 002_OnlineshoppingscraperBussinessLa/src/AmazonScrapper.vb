@@ -298,6 +298,9 @@ Public Class AmazonScrapper
                 End If
 
                 IsCompleteKeyword = True
+                ' The saved page belongs to this keyword, so the next keyword starts on its first page.
+                _IntPageCounter = 0
+                setStatus_page("")
 
                 ' Each keyword is added only once, however many of the branches above reached
                 ' it.
