@@ -616,7 +616,7 @@ Public Class frmscrapping
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Djewelry")
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Ddigital-text")
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Dmagazines")
-            GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3D=dvd")
+            GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Ddvd")
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Ddigital-music")
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Dpopular")
             GeneralCrawlingVariable._arrcatAmazonURL.Add("http://www.amazon.com/s/ref=nb_sb_noss?url=search-alias%3Dmi")
