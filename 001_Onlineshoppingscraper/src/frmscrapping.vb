@@ -545,7 +545,7 @@ Public Class frmscrapping
             Integer.TryParse(strport, ia)
             oSmtp = New System.Net.Mail.SmtpClient(SmtpClientid, ia)
             ' The mail is sent with the current Windows user's credentials.
-            oSmtp.UseDefaultCredentials = True
+            oSmtp.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             Try
                 oSmtp.Send(mmail)
                 MessageBox.Show("LogFile Successfully Send")
