@@ -132,7 +132,8 @@ Friend Module TestSupport
 
     ''' <summary>
     ''' Answers the dialogs opened on this thread while it lives: a file dialog gets the next of
-    ''' filesToPick (or Cancel when none is left), a message box is closed and its text kept.
+    ''' filesToPick (or Cancel when none is left), a message box is closed and its text kept. The
+    ''' dialogs are found as Mono's WinForms builds them (DialogForm, MessageBoxForm).
     ''' </summary>
     Friend Class DialogAnswers
         Implements IDisposable
