@@ -48,6 +48,14 @@ Public Class MainWindowTests
         Return output
     End Function
 
+    ''' <summary>
+    ''' The settings as SettingsTransfer holds them, in the order AllSettings.xml lists them.
+    ''' </summary>
+    Private Function AppliedSettings() As String()
+        Return {SettingsTransfer.UseProxyOrNot, SettingsTransfer.ProxyFilePath, SettingsTransfer.ProxyUserName, SettingsTransfer.ProxyPassword, SettingsTransfer.RequestDelaySecond, SettingsTransfer.DebugEnableOrNot,
+                SettingsTransfer.TitleScrapeorNot, SettingsTransfer.DescScrapeorNot, SettingsTransfer.SellerScrapeorNot, SettingsTransfer.SelPriceOrNot, SettingsTransfer.ModelNoScrapeorNot}
+    End Function
+
     <Fact>
     Public Sub StartMakesFoldersStatusFilesAndDefaultSettingsAndKeepsChangedOnes()
         If Directory.Exists(AppFolder()) Then Directory.Delete(AppFolder(), True)
@@ -66,8 +74,7 @@ Public Class MainWindowTests
         Assert.Equal({"0,3", "2", "TotalRecordCount:4TotalProcessed:9", "Process On Url :x"},
                      {GeneralCrawlingVariable.getStatus(), GeneralCrawlingVariable.getStatus_page(), GeneralCrawlingVariable.getStatus_process(), GeneralCrawlingVariable.getStatus_processurl()})
         Assert.Equal({"No", "", "", "", "", "No", "Yes", "Yes", "Yes", "Yes", "Yes"},
-                     {SettingsTransfer.UseProxyOrNot, SettingsTransfer.ProxyFilePath, SettingsTransfer.ProxyUserName, SettingsTransfer.ProxyPassword, SettingsTransfer.RequestDelaySecond, SettingsTransfer.DebugEnableOrNot,
-                      SettingsTransfer.TitleScrapeorNot, SettingsTransfer.DescScrapeorNot, SettingsTransfer.SellerScrapeorNot, SettingsTransfer.SelPriceOrNot, SettingsTransfer.ModelNoScrapeorNot})
+                     AppliedSettings())
 
         Dim settings As String = Path.Combine(AppFolder(), "Status", "AllSettings.xml")
         File.WriteAllText(settings, File.ReadAllText(settings).Replace("Debug=""No""", "Debug=""Yes"""), Text.Encoding.Unicode)
@@ -209,8 +216,7 @@ Public Class MainWindowTests
                          FindControl(Of CheckBox)(s, "chkselprice").Checked = False
                      End Sub)
         Assert.Equal({"Yes", proxies, "proxyuser", "secret", "7", "Yes", "No", "No", "Yes", "No", "Yes"},
-                     {SettingsTransfer.UseProxyOrNot, SettingsTransfer.ProxyFilePath, SettingsTransfer.ProxyUserName, SettingsTransfer.ProxyPassword, SettingsTransfer.RequestDelaySecond, SettingsTransfer.DebugEnableOrNot,
-                      SettingsTransfer.TitleScrapeorNot, SettingsTransfer.DescScrapeorNot, SettingsTransfer.SellerScrapeorNot, SettingsTransfer.SelPriceOrNot, SettingsTransfer.ModelNoScrapeorNot})
+                     AppliedSettings())
         Assert.Equal({&HFF, &HFE}, File.ReadAllBytes(GeneralCrawlingVariable._strXMLpath).Take(2).Select(Function(b) CInt(b)))
 
         Dim reopened As New frmsetting()
