@@ -47,7 +47,10 @@ Public Class XmlMethod
 
 
             Dim objDbConnection As Wilson.XmlDbClient.XmlDbConnection
-            strConnectionString = strConnectionString
+            ' The same settings key that the scalar methods accept is read from app settings here.
+            If strConnectionString = "DataListXML.savesetting" Then
+                strConnectionString = conf.GetValue("DataListXML.savesetting", "".GetType).ToString
+            End If
             objDbConnection = New Wilson.XmlDbClient.XmlDbConnection(strConnectionString)
 
             If objDbConnection.State = ConnectionState.Closed Then

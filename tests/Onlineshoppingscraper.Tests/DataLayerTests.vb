@@ -31,7 +31,8 @@ Public Class DataLayerTests
         Try
             Assert.True(xml.strInsertXmlSetting("Data Source=DataList.xml", "TX", "Music", "US", "Austin", "", "", "", "", "", "", "", ""))
             Assert.Equal("Music", xml.strExecuteScalar("select scategory from setting", "DataListXML.savesetting"))
-            Assert.Equal(1, xml.intExecuteScalar("select count(*) from setting", "DataListXML.savesetting"))
+            Assert.True(xml.strInsertXmlSetting("DataListXML.savesetting", "OH", "Games", "US", "Dayton", "", "", "", "", "", "", "", ""))
+            Assert.Equal(2, xml.intExecuteScalar("select count(*) from setting", "DataListXML.savesetting"))
         Finally
             Environment.CurrentDirectory = before
         End Try
