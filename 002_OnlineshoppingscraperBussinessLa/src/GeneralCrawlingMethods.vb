@@ -87,6 +87,7 @@ Public Class GeneralCrawlingMethods
                     rdr = New StreamReader(rstres.GetResponseStream)
                     strhtml = rdr.ReadToEnd()
                     rstres.Close()
+                    str.Close()
                     Return strhtml
 
 
@@ -96,6 +97,7 @@ Public Class GeneralCrawlingMethods
 
                     End If
                     GeneralCrawlingVariable.writeLog("Source Code Not Found ::" & strurl & ex.StackTrace & " " & ex.Message & " " & strproxy, True)
+                    If rstres IsNot Nothing Then rstres.Close()
 
 
                     strproxy = str.ReadLine
@@ -131,6 +133,8 @@ Public Class GeneralCrawlingMethods
                         GeneralCrawlingVariable._intReqPage += 1
                     End If
                     GeneralCrawlingVariable.writeLog("Source Code Not Found ::" & strurl & ex.StackTrace & " " & ex.Message, True)
+                    ' A response that failed while being read is closed too, so its connection is freed.
+                    If rstres IsNot Nothing Then rstres.Close()
                     i += 1
                     If i < 4 Then
                         Continue Do
@@ -202,12 +206,14 @@ Public Class GeneralCrawlingMethods
         Try
 
             ' Contains is a case-sensitive literal test, while str_GetSubString matches the
-            ' markers case-insensitively. Each pass cuts the remaining text after the first
-            ' literal end marker, so the next pass continues from there.
+            ' markers case-insensitively. Each pass cuts the remaining text after the first end
+            ' marker, in any case, so the next pass continues from there; with no end marker
+            ' left the loop ends.
             Do While (Strsource.Contains(startstr))
                 ' This overload keeps duplicates and empty results in the order they were found.
                 arr.Add(str_GetSubString(Strsource, startstr, endstr))
-                Strsource = Strsource.Substring(Strsource.IndexOf(endstr) + endstr.Length)
+                If Strsource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) = -1 Then Exit Do
+                Strsource = Strsource.Substring(Strsource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) + endstr.Length)
             Loop
         Catch ex As Exception
         End Try
@@ -238,7 +244,9 @@ Public Class GeneralCrawlingMethods
                         End If
                     End If
                 End If
-                strSource = strSource.Substring(strSource.IndexOf(endstr) + endstr.Length)
+                ' As in the overload above, the cut follows the end marker in any case, and stops without one.
+                If strSource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) = -1 Then Exit Do
+                strSource = strSource.Substring(strSource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) + endstr.Length)
             Loop
         Catch ex As Exception
         End Try
@@ -417,11 +425,10 @@ Public Class GeneralCrawlingMethods
         str = str.Replace("Ĉ", "C")
         str = str.Replace("ĉ", "c")
         ' The optional "amp;" also matches references that are still double-encoded, such as
-        ' "&amp;#34;". A Visual Basic string does not use backslash escapes, so "\" here is a
-        ' single backslash character.
-        str = Regex.Replace(str, "&(amp;)?#34;", "\")
+        ' "&amp;#34;". Quote-like references (#34, #168, #8220, #8221, #8243) become a double quote.
+        str = Regex.Replace(str, "&(amp;)?#34;", """")
         str = Regex.Replace(str, "&(amp;)?#96;", "'")
-        str = Regex.Replace(str, "&(amp;)?#168;", "\")
+        str = Regex.Replace(str, "&(amp;)?#168;", """")
         str = Regex.Replace(str, "&(amp;)?#170;", "a")
         str = Regex.Replace(str, "&(amp;)?#173;", "-")
         str = Regex.Replace(str, "&(amp;)?#175;", "-")
@@ -498,12 +505,12 @@ Public Class GeneralCrawlingMethods
         str = Regex.Replace(str, "&(amp;)?#8216;", "'")
         str = Regex.Replace(str, "&(amp;)?#8217;", "'")
         str = Regex.Replace(str, "&(amp;)?#8218;", ",")
-        str = Regex.Replace(str, "&(amp;)?#8220;", "\")
-        str = Regex.Replace(str, "&(amp;)?#8221;", "\")
+        str = Regex.Replace(str, "&(amp;)?#8220;", """")
+        str = Regex.Replace(str, "&(amp;)?#8221;", """")
         str = Regex.Replace(str, "&(amp;)?#8230;", "…")
         str = Regex.Replace(str, "&(amp;)?#8240;", "%")
         str = Regex.Replace(str, "&(amp;)?#8242;", "'")
-        str = Regex.Replace(str, "&(amp;)?#8243;", "\")
+        str = Regex.Replace(str, "&(amp;)?#8243;", """")
         str = Regex.Replace(str, "&(amp;)?#8254;", "-")
         str = Regex.Replace(str, "&(amp;)?#8260;", "/")
         str = Regex.Replace(str, "&(amp;)?#8722;", "-")

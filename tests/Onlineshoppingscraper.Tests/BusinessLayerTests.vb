@@ -165,11 +165,17 @@ Public Class BusinessLayerTests
         Dim html As String = "<li>a</li><li></li><li>a</li><li>page</li><li>b</li>"
         Assert.Equal({"a", "", "a", "page", "b"}, CType(methods.arr_GetArray(html, "<li>", "</li>"), ArrayList).Cast(Of String)())
         Assert.Equal({"a", "b"}, CType(methods.arr_GetArray(html, "<li>", "</li>", "page"), ArrayList).Cast(Of String)())
+
+        ' A one-character end marker in another case, then none at all: both forms end.
+        Dim pieces = Threading.Tasks.Task.Run(Function() {methods.arr_GetArray("<b>xA<b>yA<b>z", "<b>", "a"), methods.arr_GetArray("<b>xA<b>yA<b>z", "<b>", "a", "y")})
+        Assert.True(pieces.Wait(5000))
+        Assert.Equal({"x", "y", ""}, CType(pieces.Result(0), ArrayList).Cast(Of String)())
+        Assert.Equal({"x"}, CType(pieces.Result(1), ArrayList).Cast(Of String)())
     End Sub
 
     <Fact>
     Public Sub TextCleanersStripTagsEntitiesAndSpaces()
-        Assert.Equal("Cafe & Bar's \ Menu", methods.str_Replace_junkcharacter("  -<b>Caf&eacute;</b>   &amp;  Bar&#8217;s &#34; <i>Menu</i>" & vbCrLf & vbTab & "-  "))
+        Assert.Equal("Cafe & Bar's "" Menu ""Special""", methods.str_Replace_junkcharacter("  -<b>Caf&eacute;</b>   &amp;  Bar&#8217;s &#34; <i>Menu</i> &#8220;Special&amp;#8221;" & vbCrLf & vbTab & "-  "))
         Assert.Equal("Tea & Cake &lt;", methods.str_ReplaceTag(" <p>Tea &amp; <b>Cake</b> &lt;</p> "))
         Assert.Equal(" a b", methods.removewhitespace(" a" & vbLf & vbLf & "  b"))
         Assert.Equal("B00LAMP001", methods.pattern("ASIN: B00LAMP001.", "B0[0-9A-Z]+"))
