@@ -93,9 +93,9 @@ Public Class AmazonScrapper
                 End If
 
                 ' On resume strProcessCounter keeps the loaded "keyword,row" value, so the
-                ' saved point is written back unchanged. A fresh run saves "N," with no row
-                ' yet.
-                If Not strProcessbutttontext.Equals("btnresume") Then
+                ' saved point is written back unchanged. A fresh run, and a resumed run once
+                ' its saved row is reached, saves "N," with no row yet.
+                If Not strProcessbutttontext.Equals("btnresume") OrElse String.IsNullOrEmpty(strNewStatus) Then
                     setStatus("")
                     strProcessCounter = RowKeyword.ToString() + ","
                 End If
@@ -161,31 +161,35 @@ Public Class AmazonScrapper
                                 End If
                             End If
 
-                            If Not strNextpagelink.StartsWith("http://www.amazon.com") Then
+                            If strNextpagelink <> "" AndAlso (Not strNextpagelink.StartsWith("http://www.amazon.com")) Then
                                 strNextpagelink = "http://www.amazon.com" + strNextpagelink
 
                             End If
-                            Dim [next] As Match = Regex.Match(strNextpagelink, "page=[0-9]+")
+                            ' Without a next-page link the keyword has one result page, which
+                            ' strSource already holds.
+                            If strNextpagelink <> "" Then
+                                Dim [next] As Match = Regex.Match(strNextpagelink, "page=[0-9]+")
 
-                            strpageno = [next].Value
+                                strpageno = [next].Value
 
-                            strNextpagelink = strNextpagelink.Replace(strpageno, "page=" + strPageCounter)
-
-
-                            Dim nextpage As Match = Regex.Match(strNextpagelink, "sr_pg_[0-9]+")
-                            reg = nextpage.Value
-
-
-                            strNextpagelink = strNextpagelink.Replace(reg, "sr_pg_" + strPageCounter)
+                                strNextpagelink = strNextpagelink.Replace(strpageno, "page=" + strPageCounter)
 
 
-                            If strNextpagelink = String.Empty Or String.IsNullOrEmpty(strNextpagelink) Then
-                                If isStopped Then
-                                    _bolResShow = True
-                                    Return
+                                Dim nextpage As Match = Regex.Match(strNextpagelink, "sr_pg_[0-9]+")
+                                reg = nextpage.Value
+
+
+                                strNextpagelink = strNextpagelink.Replace(reg, "sr_pg_" + strPageCounter)
+
+
+                                If strNextpagelink = String.Empty Or String.IsNullOrEmpty(strNextpagelink) Then
+                                    If isStopped Then
+                                        _bolResShow = True
+                                        Return
+                                    End If
                                 End If
+                                strSource = objBLScrappingFunction.str_Getpagesource(strNextpagelink)
                             End If
-                            strSource = objBLScrappingFunction.str_Getpagesource(strNextpagelink)
 
                         End If
 
@@ -288,9 +292,10 @@ Public Class AmazonScrapper
 
 
                 Catch ex As Exception
-                    ' The error is swallowed. Execution falls through, so a keyword that
-                    ' failed part way is still recorded as complete below.
+                    ' The error is logged. Execution falls through, so a keyword that failed
+                    ' part way is still recorded as complete below.
                     retValue = False
+                    writeLog("Error occurs on mainScraping keyword " + _strProcesKeyword + " : " + ex.ToString(), True)
                 End Try
                 If isStopped Then
                     _bolResShow = True
@@ -673,9 +678,11 @@ Public Class AmazonScrapper
                                 straryBuddyResult1 = straryBuddyResult1.Replace("'+merchantID+'", storeID)
                                 straryBuddyResult1 = straryBuddyResult1.Replace("'+asin+'", Current_Url_ASIN)
                                 straryBuddyResult1 = "http://www.amazon.com" + straryBuddyResult1.Replace("'", "").Replace(" ", "")
+                                ' The price is read from the popover page; without one it stays empty.
+                                strCurrentPriceContent = objBLScrappingFunction.str_Getpagesource(straryBuddyResult1)
+                                straryBuddyResult1 = ""
                                 If Not (strCurrentPriceContent.IndexOf("<b class=""priceLarge"">") = -1) Then
                                     straryBuddyResult1 = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
-                                    strCurrentPriceContent = objBLScrappingFunction.str_Getpagesource(straryBuddyResult1)
                                     straryBuddyResult1 = straryBuddyResult1.Substring(0, straryBuddyResult1.IndexOf("</")).Trim()
 
                                     Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult1)
@@ -805,7 +812,7 @@ SKIPPRICE:
                     Exit Function
                 End If
 
-                If Not urlstrpagesrc.IndexOf("Item model number:") = -1 Then
+                If Not urlstrpagesrc.IndexOf("<li><b>Item model number:") = -1 Then
 
                     Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>Item model number:") + "<li><b>Item model number:".Length).Trim()
                     straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
@@ -830,7 +837,7 @@ SKIPPRICE:
                     Exit Function
                 End If
 
-                If Not urlstrpagesrc.IndexOf("ISBN-10:") = -1 Then
+                If Not urlstrpagesrc.IndexOf("<li><b>ISBN-10:") = -1 Then
                     Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-10:") + "<li><b>ISBN-10:".Length).Trim()
                     straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
 
@@ -853,7 +860,7 @@ SKIPPRICE:
                     Exit Function
                 End If
 
-                If Not urlstrpagesrc.IndexOf("ISBN-13:") = -1 Then
+                If Not urlstrpagesrc.IndexOf("<li><b>ISBN-13:") = -1 Then
 
                     Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-13:") + "<li><b>ISBN-13:".Length).Trim()
                     straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
@@ -1116,7 +1123,8 @@ SKIPPRICE:
                 End If
 
             Catch ex As Exception
-
+                flag = False
+                writeLog("Error occurs on DetailsScrape function : " + url + " " + ex.ToString(), True)
             End Try
 
         Catch ex As Exception

@@ -5,6 +5,8 @@
 '   /s/...?url=search-alias%3D<alias>&field-keywords=<words>[&page=N]   search results
 '   /<slug>/dp/<id>/...                                                product page
 '   /gp/offer-listing/<id>                                             seller offers
+'   /gp/product/du/map-popover-update.html?asin=<id>&...               price popover of a product
+'                                                                      whose price is hidden
 ' and anything else is 404. Usage: mono SiteStandIn.exe PORT [catalogue.xml]
 Imports System.IO
 Imports System.Net
@@ -75,6 +77,7 @@ Module Program
         If pathPart.StartsWith("/s/") OrElse pathPart = "/s" Then Return SearchPage(query)
         If pathPart.Contains("/dp/") Then Return ProductPage(Find(pathPart.Substring(pathPart.IndexOf("/dp/") + 4).Split("/"c)(0)))
         If pathPart.StartsWith("/gp/offer-listing/") Then Return OffersPage(Find(pathPart.Substring("/gp/offer-listing/".Length).Split("/"c)(0)))
+        If pathPart = "/gp/product/du/map-popover-update.html" Then Return PricePopover(Find(RegularExpressions.Regex.Match(query, "asin=([^&]*)").Groups(1).Value))
         Return Nothing
     End Function
 
@@ -116,7 +119,15 @@ Module Program
     Private Function ProductPage(ByVal product As XmlElement) As String
         If product Is Nothing Then Return Nothing
         Dim html As New StringBuilder("<html><head><title>Amazon.com: " & WebUtility.HtmlEncode(product.GetAttribute("title")) & "</title></head><body>" & vbLf)
-        html.Append("<table><tr><td class=""priceBlockLabel"">Price:</td><td><b class=""priceLarge"">$" & product.GetAttribute("price") & "</b></td></tr></table>" & vbLf)
+        If product.HasAttribute("listprice") Then
+            ' The price is hidden: the page shows the list price, and its script names the popover
+            ' that holds the price.
+            html.Append("<table><tr><td class=""priceBlockLabel"">Price:</td><td>To see our price, add this item to your cart. <b class=""priceLarge"">$" & product.GetAttribute("listprice") & "</b> list price</td></tr></table>" & vbLf &
+                        "<input type=""hidden"" id=""merchantID"" name=""merchantID"" value=""STANDIN01"">" & vbLf &
+                        "<script>var popover = '/gp/product/du/map-popover-update.html?asin=" & Id(product) & "&merchantID='+merchantID+'', width = 300;</script>" & vbLf)
+        Else
+            html.Append("<table><tr><td class=""priceBlockLabel"">Price:</td><td><b class=""priceLarge"">$" & product.GetAttribute("price") & "</b></td></tr></table>" & vbLf)
+        End If
         Dim offers As Integer = product.SelectNodes("offer").Count
         If offers > 0 Then
             html.Append("<div class=""mbcOlp""><span class=""olpCondLink""><a href=""/gp/offer-listing/" & Id(product) & """>" & offers & " new</a> <span>from other sellers</span></span></div>" & vbLf)
@@ -143,6 +154,11 @@ Module Program
         Next
         html.Append("</table></div>" & vbLf & "<table><tr><td class=""right"">Page 1</td></tr></table>" & vbLf)
         Return html.Append("</body></html>").ToString()
+    End Function
+
+    Private Function PricePopover(ByVal product As XmlElement) As String
+        If product Is Nothing Then Return Nothing
+        Return "<html><body><div class=""map-popover"">Our price: <b class=""priceLarge"">$" & product.GetAttribute("price") & "</b></div></body></html>"
     End Function
 
     Private Function Find(ByVal id As String) As XmlElement

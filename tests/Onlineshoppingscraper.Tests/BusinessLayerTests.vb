@@ -111,6 +111,42 @@ Public Class BusinessLayerTests
         GeneralCrawlingVariable.setStatus_page("2")
         Dim rows = Crawl("btnresume", "kettle", "desk lamp")
         Assert.Equal({" Swing Arm Desk Lamp Metal"}, Column(rows, 3))
+
+        ' A saved page for a keyword whose results fit on one page keeps that page.
+        GeneralCrawlingVariable.setStatus("0,0")
+        GeneralCrawlingVariable.setStatus_page("2")
+        Assert.Equal({" Cordless Electric Kettle", " Cordless Electric Kettle"}, Column(Crawl("btnresume", "kettle"), 3))
+    End Sub
+
+    <Fact>
+    Public Sub ResumedRunSavesTheNextKeywordsPointUnderItsOwnIndex()
+        StartSite()
+        OpenMainWindow()
+        ' A one-second delay per page leaves time to read the saved point.
+        SaveSettings(Sub(s) FindControl(Of ComboBox)(s, "cmbsecond").SelectedIndex = 1)
+        GeneralCrawlingVariable.setStatus("0,0")
+        GeneralCrawlingVariable.setStatus_page("")
+        Dim run As New Threading.Thread(Sub() Crawl("btnresume", "kettle", "desk lamp"))
+        run.Start()
+        Dim saved As String = ""
+        Threading.SpinWait.SpinUntil(Function()
+                                         saved = GeneralCrawlingVariable.getStatus()
+                                         Return saved.StartsWith("1,") OrElse Not run.IsAlive
+                                     End Function, 60000)
+        GeneralCrawlingVariable.isStopped = True
+        run.Join()
+        Assert.StartsWith("1,", saved)
+    End Sub
+
+    <Fact>
+    Public Sub HiddenPriceIsAskedOfThePricePopover()
+        StartSite()
+        OpenMainWindow()
+        Dim start As Long = LogLength()
+        Assert.True(New AmazonScrapper().DetailsScrape("http://www.amazon.com/Espresso-Machine-Steel/dp/B00ESPR001/ref=sr_1_1"))
+        Dim log As String = LogSince(start)
+        Assert.Contains("Process On This Url :http://www.amazon.com/gp/product/du/map-popover-update.html?asin=B00ESPR001&merchantID=STANDIN01", log)
+        Assert.DoesNotContain("Source Code Not Found", log)
     End Sub
 
     <Fact>
