@@ -178,11 +178,11 @@ Public Class frmscrapping
                 aryInput = str_InputKeyworddata(i).ToString.Split(",")
                 strInputdata = aryInput(0)
                 If strInputdata.Equals("") = False Then
-                    ' Duplicate keywords are skipped. The first occurrence wins and file order is
-                    ' kept.
+                    strInputdata = strInputdata.Replace("~~", "*").Trim
+                    strInputdata = strInputdata.Replace(Chr(34), "").Trim
+                    ' Duplicate keywords are skipped, compared once cleaned. The first occurrence
+                    ' wins and file order is kept.
                     If Not GeneralCrawlingVariable.arrTotalProcessedKeyword.Contains(strInputdata) Then
-                        strInputdata = strInputdata.Replace("~~", "*").Trim
-                        strInputdata = strInputdata.Replace(Chr(34), "").Trim
                         GeneralCrawlingVariable.arrTotalProcessedKeyword.Add(strInputdata)
 
                         drinputK = Me.dtInputKeyword.NewRow
@@ -548,6 +548,8 @@ Public Class frmscrapping
             oSmtp.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             Try
                 oSmtp.Send(mmail)
+                ' Disposing the message releases the attached copy, so it can be deleted.
+                mmail.Dispose()
                 MessageBox.Show("LogFile Successfully Send")
                 Try
                     File.Delete(GeneralCrawlingVariable._strLogpath.Replace(".txt", str_num & "_Copy.txt").Trim)
@@ -571,6 +573,9 @@ Public Class frmscrapping
 
     Private Sub btnGetCategory_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetCategory.Click
         Try
+            ' Another click lists the categories and their addresses once again, not twice.
+            Me.cmbCategory.Items.Clear()
+            GeneralCrawlingVariable._arrcatAmazonURL.Clear()
             Me.cmbCategory.Items.Add("All Departments")
             Me.cmbCategory.Items.Add("Automotive")
             Me.cmbCategory.Items.Add("Baby")
@@ -654,6 +659,7 @@ Public Class frmscrapping
                 Me.txtCsvInput.Text = objcsvfile.FileName
                 Dim objstramreader As StreamReader = New StreamReader(Me.txtCsvInput.Text.ToString())
                 Dim str_inputData As String = objstramreader.ReadToEnd()
+                objstramreader.Close()
 
                 ' A literal "*" in the file is turned into "~~" first, because "*" is then used as
                 ' the line separator. FillKeywordData turns "~~" back into "*". For example, "a*b"

@@ -97,7 +97,6 @@ Public Class MainWindowTests
     <Fact>
     Public Sub GetCategoryListsTheCategoriesWithTheirAddressesOneSlotLower()
         Dim window As frmscrapping = OpenMainWindow()
-        GeneralCrawlingVariable._arrcatAmazonURL = New ArrayList()
         FindControl(Of Button)(window, "btnGetCategory").PerformClick()
         Dim categories As ComboBox = FindControl(Of ComboBox)(window, "cmbCategory")
         Assert.Equal(28, categories.Items.Count)
@@ -133,7 +132,6 @@ Public Class MainWindowTests
         StartSite()
         Dim window As frmscrapping = OpenMainWindow()
         LoadInputCsv(window, "lamp" & vbLf)
-        GeneralCrawlingVariable._arrcatAmazonURL = New ArrayList()
         FindControl(Of Button)(window, "btnGetCategory").PerformClick()
         FindControl(Of ComboBox)(window, "cmbCategory").SelectedItem = "Electronics"
         ' A keyword with no match, and one already loaded.
