@@ -212,8 +212,9 @@ Public Class GeneralCrawlingMethods
             Do While (Strsource.Contains(startstr))
                 ' This overload keeps duplicates and empty results in the order they were found.
                 arr.Add(str_GetSubString(Strsource, startstr, endstr))
-                If Strsource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) = -1 Then Exit Do
-                Strsource = Strsource.Substring(Strsource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) + endstr.Length)
+                Dim intEnd As Integer = Strsource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase)
+                If intEnd = -1 Then Exit Do
+                Strsource = Strsource.Substring(intEnd + endstr.Length)
             Loop
         Catch ex As Exception
         End Try
@@ -245,8 +246,9 @@ Public Class GeneralCrawlingMethods
                     End If
                 End If
                 ' As in the overload above, the cut follows the end marker in any case, and stops without one.
-                If strSource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) = -1 Then Exit Do
-                strSource = strSource.Substring(strSource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase) + endstr.Length)
+                Dim intEnd As Integer = strSource.IndexOf(endstr, StringComparison.OrdinalIgnoreCase)
+                If intEnd = -1 Then Exit Do
+                strSource = strSource.Substring(intEnd + endstr.Length)
             Loop
         Catch ex As Exception
         End Try
