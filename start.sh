@@ -8,5 +8,5 @@ site_port=${SITE_PORT:-8080}
 mono stubs/SiteStandIn/bin/Debug/net48/SiteStandIn.exe "$site_port" & site=$!
 /usr/bin/python3 -m aiosmtpd -n -l localhost:2525 & smtp=$!
 trap 'kill $site $smtp' EXIT
-cd 001_Onlineshoppingscraper/src/bin/Debug/net48
+cd Online_shopping_scraper/bin/Debug/net48
 http_proxy=http://localhost:$site_port MONO_IOMAP=all mono Onlineshoppingscraper.exe
