@@ -10,41 +10,17 @@ Public Class AmazonScrapper
 
     Dim objDLXmlMethod As XmlMethod = New XmlMethod()
     Dim objBLScrappingFunction As GeneralCrawlingMethods = New GeneralCrawlingMethods()
-    Dim objDirectoryCrawlerSettingsBO As Object
-    Dim strCategory As String = ""
     Dim retValue As Boolean = True
-    Dim flag As Boolean = True
     Dim strtmpStatus As String = ""
     Dim strPageCounter As String = ""
 
     Public Sub mainScraping()
 
         Try
-            Dim newdetails As String = ""
-            Dim keywordForPage As String = ""
-
-            Dim strModelNo As String = ""
-            Dim strAmazonOwnUrl As String = ""
-            Dim strNewUrl As String = ""
-            Dim strTitle As String = ""
-            Dim ISBN10 As String = String.Empty
-            Dim ISBN13 As String = String.Empty
             Dim strSource As String = ""
-            Dim caturl As String = ""
-            Dim grabbedCurrentKeyWordBuddies As ArrayList = New ArrayList()
-            Dim arybuddies As ArrayList = New ArrayList()
-            keywordForPage = ""
-            newdetails = ""
-            strSource = ""
-            caturl = ""
-            strNewUrl = ""
-            strModelNo = ""
-            strAmazonOwnUrl = ""
-            strTitle = ""
-            ISBN10 = String.Empty
-            ISBN13 = String.Empty
-            grabbedCurrentKeyWordBuddies = New ArrayList()
-            arybuddies = New ArrayList()
+            Dim catUrl As String = ""
+            Dim arrDepartmentTitles As ArrayList = New ArrayList()
+            Dim arrDepartmentLinks As ArrayList = New ArrayList()
             isStopped = False
             ' A fresh start clears the saved keyword and page positions. Resume reloads the
             ' keyword position, and the page position is read per keyword further down.
@@ -70,7 +46,7 @@ Public Class AmazonScrapper
                     ' and hands "7" on at keyword 2. A non-empty status with no comma skips
                     ' every remaining keyword.
                     If Not String.IsNullOrEmpty(strNewStatus) Then
-                        If strNewStatus.ToString().Contains(",") Then
+                        If strNewStatus.Contains(",") Then
                             If strNewStatus.Contains(",") Then
                                 strtmpStatus = strNewStatus.Substring(0, strNewStatus.IndexOf(","))
                             Else
@@ -106,14 +82,12 @@ Public Class AmazonScrapper
                     setStatus(strProcessCounter)
                 End If
 
-                ' catUrl and the declared caturl are one variable, because Visual Basic names
-                ' ignore case.
                 catUrl = arrTotalProcessedKeyword(RowKeyword).ToString()
 
                 Try
                     Dim arrkw As String() = catUrl.Split("+"c)
 
-                    If Not arrkw(0).ToString() = "" Then
+                    If Not arrkw(0) = "" Then
 
                         ' "&" is encoded before spaces become "+". Otherwise a literal
                         ' ampersand would end the field-keywords value. Only the text before
@@ -148,7 +122,7 @@ Public Class AmazonScrapper
                         ' the next-page link. Example: a link with page=2 and sr_pg_2 and a
                         ' counter of "5" is fetched as page=5 and sr_pg_5. A counter of "0" or
                         ' empty keeps the first page.
-                        If (Not String.IsNullOrEmpty(strPageCounter)) AndAlso (strPageCounter.ToString() <> "0") Then
+                        If (Not String.IsNullOrEmpty(strPageCounter)) AndAlso (strPageCounter <> "0") Then
                             Dim reg As String = ""
                             Dim strNextpagelink As String = ""
                             Dim strpageno As String = ""
@@ -249,38 +223,38 @@ Public Class AmazonScrapper
                     Categorysource = objBLScrappingFunction.str_GetSubString(Categorysource, "<ul", "</ul>")
 
 
-                    arybuddies = objBLScrappingFunction.arr_GetArray(Categorysource, "<li", "</li>")
+                    arrDepartmentLinks = objBLScrappingFunction.arr_GetArray(Categorysource, "<li", "</li>")
 
                     ' The first department entry is dropped before the loop and again after
                     ' it.
-                    If arybuddies.Count > 0 Then
+                    If arrDepartmentLinks.Count > 0 Then
                         'first elementremove getstartindex
-                        arybuddies.RemoveAt(0)
+                        arrDepartmentLinks.RemoveAt(0)
                     End If
-                    For intRow_Url_a As Integer = 0 To arybuddies.Count - 1
+                    For intRow_Url_a As Integer = 0 To arrDepartmentLinks.Count - 1
                         If isStopped Then
                             ' Exit Try leaves only the inner Try. The stop check right after
                             ' it then returns.
                             Exit Try
                         End If
-                        Dim strTitle1 As String = String.Empty
+                        Dim strDepartmentTitle As String = String.Empty
 
-                        catUrl = arybuddies(intRow_Url_a)
+                        catUrl = arrDepartmentLinks(intRow_Url_a)
 
-                        strTitle1 = objBLScrappingFunction.pattern(catUrl, "<span class=""refinementLink"">[^<]*")
+                        strDepartmentTitle = objBLScrappingFunction.pattern(catUrl, "<span class=""refinementLink"">[^<]*")
                         catUrl = objBLScrappingFunction.pattern(catUrl, "href=""[^<]*""")
 
-                        strTitle1 = objBLScrappingFunction.str_Replace_junkcharacter(strTitle1)
+                        strDepartmentTitle = objBLScrappingFunction.str_Replace_junkcharacter(strDepartmentTitle)
 
                         catUrl = "www.amazon.com" + catUrl.Replace("href=""", "").Replace("""", "")
 
-                        arybuddies(intRow_Url_a) = catUrl
-                        grabbedCurrentKeyWordBuddies.Add(strTitle1)
+                        arrDepartmentLinks(intRow_Url_a) = catUrl
+                        arrDepartmentTitles.Add(strDepartmentTitle)
 
                     Next
-                    If arybuddies.Count > 0 Then
+                    If arrDepartmentLinks.Count > 0 Then
                         'first elementremove getstartindex
-                        arybuddies.RemoveAt(0)
+                        arrDepartmentLinks.RemoveAt(0)
                     End If
 
                     If GetData(strSource) Then
@@ -328,7 +302,7 @@ Public Class AmazonScrapper
 
         Catch ex As Exception
             retValue = False
-            writeLog("Error occurs on beta2 MainScrapping function : " + ex.ToString(), True)
+            writeLog("Error occurs on MainScrapping function : " + ex.ToString(), True)
         End Try
     End Sub
 
@@ -346,8 +320,6 @@ Public Class AmazonScrapper
         Try
 
             While True
-
-                grabbedCurrentKeywordProduct = New ArrayList()
 
                 ' The finders match different result-page markups. The first one to return any
                 ' link wins, and the rest are not tried.
@@ -399,12 +371,12 @@ Public Class AmazonScrapper
                     ' "N,M" from an earlier row). Otherwise Substring(0, -1) throws and the
                     ' catch ends this keyword's page walk. Example: "3," becomes "3", and row
                     ' 0 is saved as "3,0".
-                    Dim strCurrentUrl As String = getStatus()
-                    If (Not String.IsNullOrEmpty(strCurrentUrl)) Then
-                        strCurrentUrl = strCurrentUrl.Substring(0, strCurrentUrl.IndexOf(","))
+                    Dim strKeywordIndex As String = getStatus()
+                    If (Not String.IsNullOrEmpty(strKeywordIndex)) Then
+                        strKeywordIndex = strKeywordIndex.Substring(0, strKeywordIndex.IndexOf(","))
                     End If
 
-                    strProcessCounter = strCurrentUrl + "," + urlRow.ToString()
+                    strProcessCounter = strKeywordIndex + "," + urlRow.ToString()
 
 
                     setStatus(strProcessCounter)
@@ -473,7 +445,7 @@ Public Class AmazonScrapper
             End While
         Catch ex As Exception
             flag = False
-            writeLog("Error occurs on beta3 getdata function : " + ex.ToString(), True)
+            writeLog("Error occurs on getdata function : " + ex.ToString(), True)
         End Try
 
 
@@ -496,23 +468,18 @@ Public Class AmazonScrapper
         Dim Current_Url_Description As String = ""
         Dim Current_Url_ASIN As String = ""
         Dim Current_Url_ModelNumber As String = ""
-        Dim strBuddyTitle As String = String.Empty
-        Dim seller As String = String.Empty
-        Dim Strval As String = String.Empty
-        Dim SellerSales As String = String.Empty
+        Dim strUrlAsin As String = String.Empty
+        Dim strSellerPrice As String = String.Empty
+        Dim strShippingPrice As String = String.Empty
+        Dim strSellerDetail As String = String.Empty
         Dim strModelNo As String = String.Empty
         Dim Current_Url_ISBN13 As String = String.Empty
         Dim Current_Url_ISBN10 As String = String.Empty
 
         Try
-        Catch ex As Exception
-        End Try
-        Try
             Try
-                If strBuddyTitle = String.Empty Then
-                    strBuddyTitle = String.Empty
-                    strBuddyTitle = url
-                    strBuddyTitle = objBLScrappingFunction.str_GetSubString(strBuddyTitle, "\/dp\/", "\/ref")
+                If strUrlAsin = String.Empty Then
+                    strUrlAsin = objBLScrappingFunction.str_GetSubString(url, "\/dp\/", "\/ref")
                 End If
 
             Catch ex As Exception
@@ -665,27 +632,27 @@ Public Class AmazonScrapper
                     End If
 
                     If Not strCurrentPriceContent.IndexOf(">Price:") = -1 Then
-                        Dim straryBuddyResult1 As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf(">Price:") + ">Price:".Length).Trim()
-                        straryBuddyResult1 = straryBuddyResult1.Substring(0, straryBuddyResult1.IndexOf("</tr>")).Trim()
+                        Dim strPriceText As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf(">Price:") + ">Price:".Length).Trim()
+                        strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</tr>")).Trim()
 
-                        If Not straryBuddyResult1.IndexOf("To see our price") = -1 Then
+                        If Not strPriceText.IndexOf("To see our price") = -1 Then
 
                             Try
                                 Dim storeID As String = Regex.Match(urlstrpagesrc, "id=""merchantID"" name=""merchantID"" value=""[^""]*").Value
                                 storeID = storeID.Replace("id=""merchantID"" name=""merchantID"" value=""", "").Replace("""", "")
-                                straryBuddyResult1 = Regex.Match(strCurrentPriceContent, "/gp/product/du/map-popover-update.html\?[^,]*").Value
+                                strPriceText = Regex.Match(strCurrentPriceContent, "/gp/product/du/map-popover-update.html\?[^,]*").Value
 
-                                straryBuddyResult1 = straryBuddyResult1.Replace("'+merchantID+'", storeID)
-                                straryBuddyResult1 = straryBuddyResult1.Replace("'+asin+'", Current_Url_ASIN)
-                                straryBuddyResult1 = "http://www.amazon.com" + straryBuddyResult1.Replace("'", "").Replace(" ", "")
+                                strPriceText = strPriceText.Replace("'+merchantID+'", storeID)
+                                strPriceText = strPriceText.Replace("'+asin+'", Current_Url_ASIN)
+                                strPriceText = "http://www.amazon.com" + strPriceText.Replace("'", "").Replace(" ", "")
                                 ' The price is read from the popover page; without one it stays empty.
-                                strCurrentPriceContent = objBLScrappingFunction.str_Getpagesource(straryBuddyResult1)
-                                straryBuddyResult1 = ""
+                                strCurrentPriceContent = objBLScrappingFunction.str_Getpagesource(strPriceText)
+                                strPriceText = ""
                                 If Not (strCurrentPriceContent.IndexOf("<b class=""priceLarge"">") = -1) Then
-                                    straryBuddyResult1 = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
-                                    straryBuddyResult1 = straryBuddyResult1.Substring(0, straryBuddyResult1.IndexOf("</")).Trim()
+                                    strPriceText = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
+                                    strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</")).Trim()
 
-                                    Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult1)
+                                    Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
                                 End If
 
                             Catch ex As Exception
@@ -698,15 +665,15 @@ Public Class AmazonScrapper
                             End If
 
                             If Not (strCurrentPriceContent.IndexOf("<b class=""priceLarge"">") = -1) Then
-                                straryBuddyResult1 = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
-                                straryBuddyResult1 = straryBuddyResult1.Substring(0, straryBuddyResult1.IndexOf("</")).Trim()
+                                strPriceText = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
+                                strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</")).Trim()
 
-                                Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult1)
+                                Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
                             End If
 
                         End If
 
-                        Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult1)
+                        Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
 
                         Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_Price)
                     Else
@@ -719,29 +686,29 @@ Public Class AmazonScrapper
                                 GoTo SKIPPRICE
                             End If
 
-                            Dim straryBuddyResult2 As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
-                            straryBuddyResult2 = straryBuddyResult2.Substring(0, straryBuddyResult2.IndexOf("</")).Trim()
-                            Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult2)
+                            Dim strPriceText As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("class=""priceLarge"">") + "class=""priceLarge"">".Length).Trim()
+                            strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</")).Trim()
+                            Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
                         Else
                             If Not strCurrentPriceContent.IndexOf("<span class=""price"">") = -1 Then
                                 If isStopped Then
                                     _bolResShow = True
                                     Exit Function
                                 End If
-                                Dim straryBuddyResult As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("<span class=""price"">") + "<span class=""price"">".Length).Trim()
-                                straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</")).Trim()
+                                Dim strPriceText As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("<span class=""price"">") + "<span class=""price"">".Length).Trim()
+                                strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</")).Trim()
 
-                                Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                                Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
                             Else
                                 If Not strCurrentPriceContent.IndexOf("Price:") = -1 Then
                                     If isStopped Then
                                         _bolResShow = True
                                         Exit Function
                                     End If
-                                    Dim straryBuddyResult As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("Price:") + "Price:".Length).Trim()
-                                    straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</tr>")).Trim()
+                                    Dim strPriceText As String = strCurrentPriceContent.Substring(strCurrentPriceContent.IndexOf("Price:") + "Price:".Length).Trim()
+                                    strPriceText = strPriceText.Substring(0, strPriceText.IndexOf("</tr>")).Trim()
 
-                                    Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                                    Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(strPriceText)
 
                                     Current_Url_Price = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_Price)
                                 End If
@@ -766,11 +733,11 @@ SKIPPRICE:
                         Exit Function
                     End If
 
-                    Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ASIN:") + "<li><b>ASIN:".Length).Trim()
-                    straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
+                    Dim strAsinText As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ASIN:") + "<li><b>ASIN:".Length).Trim()
+                    strAsinText = strAsinText.Substring(0, strAsinText.IndexOf("</li>")).Trim()
 
 
-                    Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                    Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(strAsinText)
 
                     Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_ASIN)
                 End If
@@ -781,11 +748,11 @@ SKIPPRICE:
                             _bolResShow = True
                             Exit Function
                         End If
-                        Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("ASIN:</span>") + "ASIN:</span>".Length).Trim()
-                        straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf(" ")).Trim()
+                        Dim strAsinText As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("ASIN:</span>") + "ASIN:</span>".Length).Trim()
+                        strAsinText = strAsinText.Substring(0, strAsinText.IndexOf(" ")).Trim()
 
 
-                        Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                        Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(strAsinText)
 
                         Current_Url_ASIN = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_ASIN)
                     End If
@@ -814,10 +781,10 @@ SKIPPRICE:
 
                 If Not urlstrpagesrc.IndexOf("<li><b>Item model number:") = -1 Then
 
-                    Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>Item model number:") + "<li><b>Item model number:".Length).Trim()
-                    straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
+                    Dim strModelText As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>Item model number:") + "<li><b>Item model number:".Length).Trim()
+                    strModelText = strModelText.Substring(0, strModelText.IndexOf("</li>")).Trim()
 
-                    Current_Url_ModelNumber = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                    Current_Url_ModelNumber = objBLScrappingFunction.str_Replace_junkcharacter(strModelText)
 
                     Current_Url_ModelNumber = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_ModelNumber)
                 End If
@@ -838,10 +805,10 @@ SKIPPRICE:
                 End If
 
                 If Not urlstrpagesrc.IndexOf("<li><b>ISBN-10:") = -1 Then
-                    Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-10:") + "<li><b>ISBN-10:".Length).Trim()
-                    straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
+                    Dim strIsbnText As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-10:") + "<li><b>ISBN-10:".Length).Trim()
+                    strIsbnText = strIsbnText.Substring(0, strIsbnText.IndexOf("</li>")).Trim()
 
-                    Current_Url_ISBN10 = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                    Current_Url_ISBN10 = objBLScrappingFunction.str_Replace_junkcharacter(strIsbnText)
 
                     Current_Url_ISBN10 = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_ISBN10)
                 End If
@@ -862,10 +829,10 @@ SKIPPRICE:
 
                 If Not urlstrpagesrc.IndexOf("<li><b>ISBN-13:") = -1 Then
 
-                    Dim straryBuddyResult As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-13:") + "<li><b>ISBN-13:".Length).Trim()
-                    straryBuddyResult = straryBuddyResult.Substring(0, straryBuddyResult.IndexOf("</li>")).Trim()
+                    Dim strIsbnText As String = urlstrpagesrc.Substring(urlstrpagesrc.IndexOf("<li><b>ISBN-13:") + "<li><b>ISBN-13:".Length).Trim()
+                    strIsbnText = strIsbnText.Substring(0, strIsbnText.IndexOf("</li>")).Trim()
 
-                    Current_Url_ISBN13 = objBLScrappingFunction.str_Replace_junkcharacter(straryBuddyResult)
+                    Current_Url_ISBN13 = objBLScrappingFunction.str_Replace_junkcharacter(strIsbnText)
 
                     Current_Url_ISBN13 = objBLScrappingFunction.str_Replace_junkcharacter(Current_Url_ISBN13)
                 End If
@@ -909,8 +876,6 @@ SKIPPRICE:
 
                     If Not sellerPageUrl.Contains("www.amazon.com") Then
                         sellerPageUrl = ("http://www.amazon.com" + sellerPageUrl)
-                    Else
-
                     End If
 
                     If Not (Current_Url_ASIN = "") Then
@@ -940,93 +905,89 @@ SKIPPRICE:
 
                     Dim sellerHtml As String = String.Empty
                     sellerHtml = objBLScrappingFunction.str_Getpagesource(sellerPageUrl)
-                    Dim sellerPrice As ArrayList = New ArrayList()
+                    Dim sellerRows As ArrayList = New ArrayList()
                     sellerHtml = sellerHtml.Substring(sellerHtml.IndexOf("<div class=""resultsset"">"))
                     sellerHtml = sellerHtml.Substring(0, sellerHtml.IndexOf("<td class=""right"">"))
                     sellerHtml = sellerHtml.Substring(sellerHtml.IndexOf("<table cellspacing=""0"" cellpadding=""0"" width=""100%"" border=""0"">"))
-                    sellerPrice = objBLScrappingFunction.arr_GetArray(sellerHtml, "<tbody class=""result"">", "</tbody>")
+                    sellerRows = objBLScrappingFunction.arr_GetArray(sellerHtml, "<tbody class=""result"">", "</tbody>")
 
                     ' Only adjacent identical rows are removed, so equal rows that are not
                     ' next to each other remain.
-                    For i As Integer = (sellerPrice.Count - 1) To 1 Step (-1)
-                        If sellerPrice(i).ToString() = sellerPrice((i - 1)).ToString() Then
-                            sellerPrice.RemoveAt(i)
-                        Else
-
+                    For i As Integer = (sellerRows.Count - 1) To 1 Step (-1)
+                        If sellerRows(i).ToString() = sellerRows((i - 1)).ToString() Then
+                            sellerRows.RemoveAt(i)
                         End If
                     Next
                     ' The loop stops at index 1, so an empty first row is kept and written as
                     ' a seller with "Not Display" as its price.
-                    For i1 As Integer = (sellerPrice.Count - 1) To 1 Step (-1)
-                        If sellerPrice(i1).ToString() = "" Then
-                            sellerPrice.RemoveAt(i1)
-                        Else
-
+                    For i1 As Integer = (sellerRows.Count - 1) To 1 Step (-1)
+                        If sellerRows(i1).ToString() = "" Then
+                            sellerRows.RemoveAt(i1)
                         End If
                     Next
 
 
-                    For intSeller As Integer = 0 To sellerPrice.Count - 1
+                    For intSeller As Integer = 0 To sellerRows.Count - 1
 
-                        Dim strSeller As String = (CStr(sellerPrice(intSeller)))
+                        Dim strSellerRow As String = (CStr(sellerRows(intSeller)))
                         ' A seller row without a price span is written as "Not Display".
-                        If Not strSeller.IndexOf("<span class=""price"">") = -1 Then
+                        If Not strSellerRow.IndexOf("<span class=""price"">") = -1 Then
 
-                            seller = (strSeller.Substring(strSeller.IndexOf("<span class=""price"">")))
+                            strSellerPrice = (strSellerRow.Substring(strSellerRow.IndexOf("<span class=""price"">")))
 
-                            seller = (seller.Substring(0, seller.IndexOf("</span>")))
-                            seller = seller.Replace("$", "")
-                            seller = objBLScrappingFunction.str_Replace_junkcharacter(seller)
+                            strSellerPrice = (strSellerPrice.Substring(0, strSellerPrice.IndexOf("</span>")))
+                            strSellerPrice = strSellerPrice.Replace("$", "")
+                            strSellerPrice = objBLScrappingFunction.str_Replace_junkcharacter(strSellerPrice)
                         Else
-                            seller = "Not Display"
+                            strSellerPrice = "Not Display"
                         End If
 
-                        If Not strSeller.IndexOf("<div class=""shipping_block"">") = -1 Then
-                            Strval = (strSeller.Substring(strSeller.IndexOf("<div class=""shipping_block"">")))
+                        If Not strSellerRow.IndexOf("<div class=""shipping_block"">") = -1 Then
+                            strShippingPrice = (strSellerRow.Substring(strSellerRow.IndexOf("<div class=""shipping_block"">")))
 
-                            Strval = (Strval.Substring(0, Strval.IndexOf("</div>")))
-                            Strval = objBLScrappingFunction.str_Replace_junkcharacter(Strval)
-                            Strval = Strval.Replace("  ", " ")
-                            Strval = Strval.Replace("shipping", "")
-                            Strval = Strval.Replace("+", "")
-                            Strval = Strval.Replace("$", "")
+                            strShippingPrice = (strShippingPrice.Substring(0, strShippingPrice.IndexOf("</div>")))
+                            strShippingPrice = objBLScrappingFunction.str_Replace_junkcharacter(strShippingPrice)
+                            strShippingPrice = strShippingPrice.Replace("  ", " ")
+                            strShippingPrice = strShippingPrice.Replace("shipping", "")
+                            strShippingPrice = strShippingPrice.Replace("+", "")
+                            strShippingPrice = strShippingPrice.Replace("$", "")
 
-                            Strval = objBLScrappingFunction.str_Replace_junkcharacter(Strval)
-
-                        End If
-
-                        If Not strSeller.IndexOf("<ul class=""sellerInformation"">") = -1 Then
-
-                            SellerSales = (strSeller.Substring(strSeller.IndexOf("<ul class=""sellerInformation"">")))
-
-                            SellerSales = (SellerSales.Substring(0, SellerSales.IndexOf("</a>")))
-
-                            SellerSales = (SellerSales.Substring(SellerSales.IndexOf("alt=""")))
-
-                            SellerSales = (SellerSales.Replace("alt=""", ""))
-                            SellerSales = (SellerSales.Substring(0, SellerSales.IndexOf("""")))
-
-                            SellerSales = objBLScrappingFunction.str_Replace_junkcharacter(SellerSales)
-
+                            strShippingPrice = objBLScrappingFunction.str_Replace_junkcharacter(strShippingPrice)
 
                         End If
 
-                        If Not (SellerSales = "") Then
-                            SellerSales = Regex.Replace(SellerSales, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
+                        If Not strSellerRow.IndexOf("<ul class=""sellerInformation"">") = -1 Then
+
+                            strSellerDetail = (strSellerRow.Substring(strSellerRow.IndexOf("<ul class=""sellerInformation"">")))
+
+                            strSellerDetail = (strSellerDetail.Substring(0, strSellerDetail.IndexOf("</a>")))
+
+                            strSellerDetail = (strSellerDetail.Substring(strSellerDetail.IndexOf("alt=""")))
+
+                            strSellerDetail = (strSellerDetail.Replace("alt=""", ""))
+                            strSellerDetail = (strSellerDetail.Substring(0, strSellerDetail.IndexOf("""")))
+
+                            strSellerDetail = objBLScrappingFunction.str_Replace_junkcharacter(strSellerDetail)
+
+
                         End If
 
-                        If Not (Strval = "") Then
-                            Strval = Regex.Replace(Strval, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
+                        If Not (strSellerDetail = "") Then
+                            strSellerDetail = Regex.Replace(strSellerDetail, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
                         End If
-                        If Not (seller = "") Then
-                            seller = Regex.Replace(seller, "[1]*[5]*[8]*", "*")
+
+                        If Not (strShippingPrice = "") Then
+                            strShippingPrice = Regex.Replace(strShippingPrice, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
+                        End If
+                        If Not (strSellerPrice = "") Then
+                            strSellerPrice = Regex.Replace(strSellerPrice, "[1]*[5]*[8]*", "*")
                         End If
                         Current_Url_ModelNumber = Regex.Replace(Current_Url_ModelNumber, "[1]*[5]*[8]*", "*")
                         If SettingsTransfer.SellerScrapeorNot = "No" Then
-                            SellerSales = ""
+                            strSellerDetail = ""
                         End If
                         If SettingsTransfer.SelPriceOrNot = "No" Then
-                            seller = ""
+                            strSellerPrice = ""
                         End If
 
                         If isStopped Then
@@ -1050,13 +1011,13 @@ SKIPPRICE:
                             Exit Function
                         End If
 
-                        ' Queue entry format: ASIN~Title~Description~SellerSales~seller. The
+                        ' Queue entry format: ASIN~Title~Description~seller detail~seller price. The
                         ' CSV row also carries model number, shipping, and the product URL.
-                        CurrentRecordQueue.Enqueue(Current_Url_ASIN + "~" + Current_Url_Title + "~" + Current_Url_Description + "~" + SellerSales + "~" + seller)
-                        setStatus_process("TotalRecordCount:" + _intRecordCount.ToString() + "TotalProcessed:" + CStr(CDbl(_intUrlCount.ToString())))
+                        CurrentRecordQueue.Enqueue(Current_Url_ASIN + "~" + Current_Url_Title + "~" + Current_Url_Description + "~" + strSellerDetail + "~" + strSellerPrice)
+                        setStatus_process("TotalRecordCount:" + _intRecordCount.ToString() + "TotalProcessed:" + _intUrlCount.ToString())
 
 
-                        objDLXmlMethod.Write_Data_To_CSV(_strOutPutpath, "Amazon", Current_Url_ASIN, Current_Url_ModelNumber, Current_Url_Title, Current_Url_Description, SellerSales, seller, Strval, url)
+                        objDLXmlMethod.Write_Data_To_CSV(_strOutPutpath, "Amazon", Current_Url_ASIN, Current_Url_ModelNumber, Current_Url_Title, Current_Url_Description, strSellerDetail, strSellerPrice, strShippingPrice, url)
 
                     Next
                 Else
@@ -1068,15 +1029,15 @@ SKIPPRICE:
                         Current_Url_Description = Regex.Replace(Current_Url_Description, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
                     End If
 
-                    If Not (SellerSales = "") Then
-                        SellerSales = Regex.Replace(SellerSales, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
+                    If Not (strSellerDetail = "") Then
+                        strSellerDetail = Regex.Replace(strSellerDetail, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
                     End If
 
-                    If Not (Strval = "") Then
-                        Strval = Regex.Replace(Strval, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
+                    If Not (strShippingPrice = "") Then
+                        strShippingPrice = Regex.Replace(strShippingPrice, "[Aa]*[Ee]*[Ii]*[Oo]*[Uu]*", "*")
                     End If
-                    If Not (seller = "") Then
-                        seller = Regex.Replace(seller, "[1]*[5]*[8]*", "*")
+                    If Not (strSellerPrice = "") Then
+                        strSellerPrice = Regex.Replace(strSellerPrice, "[1]*[5]*[8]*", "*")
                     End If
 
                     Current_Url_ModelNumber = Regex.Replace(Current_Url_ModelNumber, "[1]*[5]*[8]*", "*")
@@ -1093,10 +1054,10 @@ SKIPPRICE:
                     End If
 
                     If SettingsTransfer.SellerScrapeorNot = "No" Then
-                        SellerSales = ""
+                        strSellerDetail = ""
                     End If
                     If SettingsTransfer.SelPriceOrNot = "No" Then
-                        seller = ""
+                        strSellerPrice = ""
                     End If
                     If isStopped Then
                         _bolResShow = True
@@ -1114,10 +1075,10 @@ SKIPPRICE:
                     End If
                     ' Same queue format as the seller branch. The seller and shipping fields
                     ' are empty unless set earlier.
-                    CurrentRecordQueue.Enqueue(Current_Url_ASIN + "~" + Current_Url_Title + "~" + Current_Url_Description + "~" + SellerSales + "~" + seller)
-                    setStatus_process("TotalRecordCount:" + _intRecordCount.ToString() + "TotalProcessed:" + CStr(CDbl(_intUrlCount.ToString())))
+                    CurrentRecordQueue.Enqueue(Current_Url_ASIN + "~" + Current_Url_Title + "~" + Current_Url_Description + "~" + strSellerDetail + "~" + strSellerPrice)
+                    setStatus_process("TotalRecordCount:" + _intRecordCount.ToString() + "TotalProcessed:" + _intUrlCount.ToString())
 
-                    objDLXmlMethod.Write_Data_To_CSV(_strOutPutpath, "Amazon", Current_Url_ASIN, Current_Url_ModelNumber, Current_Url_Title, Current_Url_Description, SellerSales, seller, Strval, url)
+                    objDLXmlMethod.Write_Data_To_CSV(_strOutPutpath, "Amazon", Current_Url_ASIN, Current_Url_ModelNumber, Current_Url_Title, Current_Url_Description, strSellerDetail, strSellerPrice, strShippingPrice, url)
 
 
                 End If
@@ -1153,18 +1114,18 @@ CONTINUESCRAPING:
     Public Function FindProduct(ByVal source As String) As ArrayList
         Dim listUrl As ArrayList = New ArrayList()
         Try
-            Dim strpatrra As String = "<a class=""title"" href=""[^""]*"
+            Dim strLinkPattern As String = "<a class=""title"" href=""[^""]*"
 
             Dim str As String = ""
 
 
-            Dim newCategoryUrlRegex As Regex = New Regex(strpatrra, RegexOptions.IgnoreCase)
+            Dim productLinkRegex As Regex = New Regex(strLinkPattern, RegexOptions.IgnoreCase)
 
-            Dim newCategoryUrlMatch As Match = newCategoryUrlRegex.Match(source)
+            Dim productLinkMatch As Match = productLinkRegex.Match(source)
 
-            While newCategoryUrlMatch.Success
-                str = newCategoryUrlMatch.Value
-                newCategoryUrlMatch = newCategoryUrlMatch.NextMatch()
+            While productLinkMatch.Success
+                str = productLinkMatch.Value
+                productLinkMatch = productLinkMatch.NextMatch()
                 str = Regex.Match(str, "href=""[^""]*").Value
                 str = str.Replace("href=""", "")
                 If Not listUrl.Contains(str) Then
@@ -1183,18 +1144,18 @@ CONTINUESCRAPING:
     Public Function FindProduct1(ByVal source As String) As ArrayList
         Dim listUrl As ArrayList = New ArrayList()
         Try
-            Dim strpatrra As String = " class=""productTitle""><a href=""[^""]*"
+            Dim strLinkPattern As String = " class=""productTitle""><a href=""[^""]*"
 
             Dim str As String = ""
 
 
-            Dim newCategoryUrlRegex As Regex = New Regex(strpatrra, RegexOptions.IgnoreCase)
+            Dim productLinkRegex As Regex = New Regex(strLinkPattern, RegexOptions.IgnoreCase)
 
-            Dim newCategoryUrlMatch As Match = newCategoryUrlRegex.Match(source)
+            Dim productLinkMatch As Match = productLinkRegex.Match(source)
 
-            While newCategoryUrlMatch.Success
-                str = newCategoryUrlMatch.Value
-                newCategoryUrlMatch = newCategoryUrlMatch.NextMatch()
+            While productLinkMatch.Success
+                str = productLinkMatch.Value
+                productLinkMatch = productLinkMatch.NextMatch()
                 str = Regex.Match(str, "href=""[^""]*").Value
                 str = str.Replace("href=""", "")
                 If Not listUrl.Contains(str) Then
@@ -1213,17 +1174,17 @@ CONTINUESCRAPING:
     Public Function FindProduct2(ByVal source As String) As ArrayList
         Dim listUrl As ArrayList = New ArrayList()
         Try
-            Dim strpatrra As String = "<DIV class=title><A class=title href=""[^""]*"
+            Dim strLinkPattern As String = "<DIV class=title><A class=title href=""[^""]*"
 
             Dim str As String = ""
 
-            Dim newCategoryUrlRegex As Regex = New Regex(strpatrra, RegexOptions.IgnoreCase)
+            Dim productLinkRegex As Regex = New Regex(strLinkPattern, RegexOptions.IgnoreCase)
 
-            Dim newCategoryUrlMatch As Match = newCategoryUrlRegex.Match(source)
+            Dim productLinkMatch As Match = productLinkRegex.Match(source)
 
-            While newCategoryUrlMatch.Success
-                str = newCategoryUrlMatch.Value
-                newCategoryUrlMatch = newCategoryUrlMatch.NextMatch()
+            While productLinkMatch.Success
+                str = productLinkMatch.Value
+                productLinkMatch = productLinkMatch.NextMatch()
                 str = Regex.Match(str, "href=""[^""]*").Value
                 str = str.Replace("href=""", "")
                 If Not listUrl.Contains(str) Then
@@ -1242,17 +1203,17 @@ CONTINUESCRAPING:
     Public Function FindProduct3(ByVal source As String) As ArrayList
         Dim listUrl As ArrayList = New ArrayList()
         Try
-            Dim strpatrra As String = " class=productTitle><A href=""[^""]*"
+            Dim strLinkPattern As String = " class=productTitle><A href=""[^""]*"
 
             Dim str As String = ""
 
-            Dim newCategoryUrlRegex As Regex = New Regex(strpatrra, RegexOptions.IgnoreCase)
+            Dim productLinkRegex As Regex = New Regex(strLinkPattern, RegexOptions.IgnoreCase)
 
-            Dim newCategoryUrlMatch As Match = newCategoryUrlRegex.Match(source)
+            Dim productLinkMatch As Match = productLinkRegex.Match(source)
 
-            While newCategoryUrlMatch.Success
-                str = newCategoryUrlMatch.Value
-                newCategoryUrlMatch = newCategoryUrlMatch.NextMatch()
+            While productLinkMatch.Success
+                str = productLinkMatch.Value
+                productLinkMatch = productLinkMatch.NextMatch()
                 str = Regex.Match(str, "href=""[^""]*").Value
                 str = str.Replace("href=""", "")
                 If Not listUrl.Contains(str) Then
@@ -1273,17 +1234,17 @@ CONTINUESCRAPING:
         Try
             ' The gap between the id and the anchor may hold any characters except a double
             ' quote.
-            Dim strpatrra As String = "<DIV class=productTitle id=srProductTitle[^""]*<A href=""[^""]*"
+            Dim strLinkPattern As String = "<DIV class=productTitle id=srProductTitle[^""]*<A href=""[^""]*"
 
             Dim str As String = ""
 
-            Dim newCategoryUrlRegex As Regex = New Regex(strpatrra, RegexOptions.IgnoreCase)
+            Dim productLinkRegex As Regex = New Regex(strLinkPattern, RegexOptions.IgnoreCase)
 
-            Dim newCategoryUrlMatch As Match = newCategoryUrlRegex.Match(source)
+            Dim productLinkMatch As Match = productLinkRegex.Match(source)
 
-            While newCategoryUrlMatch.Success
-                str = newCategoryUrlMatch.Value
-                newCategoryUrlMatch = newCategoryUrlMatch.NextMatch()
+            While productLinkMatch.Success
+                str = productLinkMatch.Value
+                productLinkMatch = productLinkMatch.NextMatch()
                 str = Regex.Match(str, "href=""[^""]*").Value
                 str = str.Replace("href=""", "")
                 If Not listUrl.Contains(str) Then
