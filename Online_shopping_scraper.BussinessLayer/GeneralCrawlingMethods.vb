@@ -39,13 +39,13 @@ Public Class GeneralCrawlingMethods
         Dim rstres As HttpWebResponse = Nothing
         Dim rdr As StreamReader = Nothing
         Dim pro As New WebProxy
-        Dim str As StreamReader = Nothing
+        Dim proxyReader As StreamReader = Nothing
         Dim strproxy As String = ""
         Dim i As Integer = 0
         strurl = strurl.Replace("//", "/")
         strurl = strurl.Replace(":/", "://")
       
-        Dim strProxyisCheck As String = ""
+        Dim strProxyFilePath As String = ""
         Dim strDelay As String = ""
         Dim strUsername As String = SettingsTransfer.ProxyUserName
         Dim strPasswordProxy As String = SettingsTransfer.ProxyPassword
@@ -55,17 +55,17 @@ Public Class GeneralCrawlingMethods
         ' call, before the first attempt, and not between retries. A value that is not numeric
         ' makes Convert.ToInt32 throw out of this function.
         If strDelay <> "" Then
-            intDelay = Convert.ToInt32(strDelay.ToString())
+            intDelay = Convert.ToInt32(strDelay)
             intDelay = intDelay * 1000
             Thread.Sleep(intDelay)
         End If
-        strProxyisCheck = SettingsTransfer.ProxyFilePath
+        strProxyFilePath = SettingsTransfer.ProxyFilePath
 
-        If Not String.IsNullOrEmpty(strProxyisCheck) Then
+        If Not String.IsNullOrEmpty(strProxyFilePath) Then
 
             GeneralCrawlingVariable.writeLog("Application runs with Proxy", True)
-            str = New StreamReader(strProxyisCheck)
-            strproxy = str.ReadLine()
+            proxyReader = New StreamReader(strProxyFilePath)
+            strproxy = proxyReader.ReadLine()
 
 
             Do While Not strproxy.Trim Is Nothing
@@ -75,8 +75,6 @@ Public Class GeneralCrawlingMethods
                     strproxy = strproxy.Replace("""", "").Trim
                     pro = New WebProxy(strproxy)
                     If Not String.IsNullOrEmpty(strPasswordProxy) And Not String.IsNullOrEmpty(strUsername) Then
-                        strPasswordProxy = strPasswordProxy
-                        strUsername = strUsername
                         pro.Credentials = New NetworkCredential(strUsername, strPasswordProxy)
                     End If
                     rstreq = HttpWebRequest.Create(strurl)
@@ -87,7 +85,7 @@ Public Class GeneralCrawlingMethods
                     rdr = New StreamReader(rstres.GetResponseStream)
                     strhtml = rdr.ReadToEnd()
                     rstres.Close()
-                    str.Close()
+                    proxyReader.Close()
                     Return strhtml
 
 
@@ -100,7 +98,7 @@ Public Class GeneralCrawlingMethods
                     If rstres IsNot Nothing Then rstres.Close()
 
 
-                    strproxy = str.ReadLine
+                    strproxy = proxyReader.ReadLine
 
 
                 End Try
@@ -573,17 +571,17 @@ Public Class GeneralCrawlingMethods
         Return str
     End Function
 
-    Public Function pattern(ByVal sor As String, ByVal patern As String) As String
+    Public Function pattern(ByVal source As String, ByVal strPattern As String) As String
         ' Unlike str_matchStr, this match is case-sensitive and the pattern is used unescaped. It
         ' returns "" when there is no match.
-        Dim objMatch As Match = Regex.Match(sor, patern)
+        Dim objMatch As Match = Regex.Match(source, strPattern)
         Return objMatch.Value
     End Function
 
-    Public Function phonereg(ByVal sor As String, ByVal patern As String) As Object
+    Public Function phonereg(ByVal source As String, ByVal strPattern As String) As Object
 
         Dim objMatch As Match
-        objMatch = Regex.Match(sor, patern)
+        objMatch = Regex.Match(source, strPattern)
         Return objMatch.Value
 
     End Function
@@ -591,17 +589,16 @@ Public Class GeneralCrawlingMethods
     ''' FindLink() used to get list of link from html code using patern 
     ''' </summary>
     ''' <param name="source">takes html code</param>
-    ''' <param name="patern">takes patern to find link</param>
+    ''' <param name="strPattern">takes pattern to find link</param>
     ''' <returns>arraylist</returns>
     ''' <remarks></remarks>
-    Public Function FindLink(ByVal source As String, ByVal patern As String) As Object
+    Public Function FindLink(ByVal source As String, ByVal strPattern As String) As Object
         Dim arr As New ArrayList
         Dim link As String
         Dim match As Match
-        Dim pattern As String = patern
         ' The match is case-insensitive and each whole match is kept, not a group within it.
         ' Repeated links are kept only once, in first-seen order.
-        Dim reg As Regex = New Regex(pattern, RegexOptions.IgnoreCase)
+        Dim reg As Regex = New Regex(strPattern, RegexOptions.IgnoreCase)
         match = reg.Match(source)
         Do While match.Success
             link = match.Value

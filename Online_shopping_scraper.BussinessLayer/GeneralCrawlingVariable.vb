@@ -149,8 +149,7 @@ Public Module GeneralCrawlingVariable
     Public Sub WritePageSource(ByVal ps As String, ByVal filename As String)
 
         Try
-            Dim sw As System.IO.StreamWriter = Nothing
-            sw = New System.IO.StreamWriter(filename, False)
+            Dim sw As New System.IO.StreamWriter(filename, False)
             sw.Write(ps)
             sw.Close()
         Catch ex As Exception
@@ -170,7 +169,7 @@ Public Module GeneralCrawlingVariable
             ' The False argument turns off byte order mark detection. It has nothing to do with
             ' appending.
             sr = New System.IO.StreamReader(_statusFileName, False)
-            str = sr.ReadToEnd.ToString.Trim
+            str = sr.ReadToEnd.Trim
             sr.Close()
             Return str
         Catch ex As Exception
@@ -199,7 +198,7 @@ Public Module GeneralCrawlingVariable
             Dim sr As System.IO.StreamReader
             Dim str As String = Nothing
             sr = New System.IO.StreamReader(_pageFileName, False)
-            str = sr.ReadToEnd.ToString.Trim
+            str = sr.ReadToEnd.Trim
             sr.Close()
             Return str
         Catch ex As Exception

@@ -41,7 +41,7 @@ Public Class XmlMethod
     Public Function strExecuteNonQuery(ByVal strQuery As String, ByVal strConnectionString As String)
 
 
-        Dim strResult As Boolean = False
+        Dim blnResult As Boolean = False
         SyncLock locker
             Dim conf As New System.Configuration.AppSettingsReader()
 
@@ -60,11 +60,11 @@ Public Class XmlMethod
                 Dim objCmd As System.Data.IDbCommand
                 objCmd = objDbConnection.CreateCommand()
                 objCmd.CommandText = strQuery
-                strResult = objCmd.ExecuteNonQuery()
+                objCmd.ExecuteNonQuery()
 
-                strResult = True
+                blnResult = True
             Catch ex As Exception
-                strResult = False
+                blnResult = False
 
             Finally
                 ' Closing in Finally releases the XML file after both success and failure.
@@ -74,15 +74,14 @@ Public Class XmlMethod
             End Try
         End SyncLock
 
-        Return strResult
+        Return blnResult
     End Function
 
     ''' <summary>
     ''' Returns an empty string when the query throws.
     ''' </summary>
     Function strExecuteScalar(ByVal strQuery As String, ByVal strConnectionString As String)
-        Dim strResult As Boolean = False
-        Dim s As String = ""
+        Dim strValue As String = ""
         SyncLock locker
             Dim conf As New System.Configuration.AppSettingsReader()
 
@@ -101,17 +100,15 @@ Public Class XmlMethod
                 Dim objCmd As System.Data.IDbCommand
                 objCmd = objDbConnection.CreateCommand()
                 objCmd.CommandText = strQuery
-                s = objCmd.ExecuteScalar()
-                strResult = True
+                strValue = objCmd.ExecuteScalar()
             Catch ex As Exception
-                strResult = False
             Finally
                 If objDbConnection.State = ConnectionState.Open Then
                     objDbConnection.Close()
                 End If
             End Try
         End SyncLock
-        Return s
+        Return strValue
     End Function
 
 
@@ -119,8 +116,7 @@ Public Class XmlMethod
     ''' Returns 0 when the query throws.
     ''' </summary>
     Function intExecuteScalar(ByVal strQuery As String, ByVal strConnectionString As String)
-        Dim strResult As Boolean = False
-        Dim s As Integer = 0
+        Dim intValue As Integer = 0
         SyncLock locker
             Dim conf As New System.Configuration.AppSettingsReader()
 
@@ -136,17 +132,15 @@ Public Class XmlMethod
                 Dim objCmd As System.Data.IDbCommand
                 objCmd = objDbConnection.CreateCommand()
                 objCmd.CommandText = strQuery
-                s = objCmd.ExecuteScalar()
-                strResult = True
+                intValue = objCmd.ExecuteScalar()
             Catch ex As Exception
-                strResult = False
             Finally
                 If objDbConnection.State = ConnectionState.Open Then
                     objDbConnection.Close()
                 End If
             End Try
         End SyncLock
-        Return s
+        Return intValue
     End Function
 #End Region
 
