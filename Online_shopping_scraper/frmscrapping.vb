@@ -25,11 +25,10 @@ Public Class frmscrapping
     Dim span As TimeSpan
     Dim strtimeduration As String
     Dim strtemp As String
-    Dim strApplicatiopstatusurl As String
+    Dim strApplicationStatusUrl As String
     Dim strRecordCount As String
     Dim strProcessUrl As String
     Dim strProcessUrlCount As String
-    Dim dttemp As New DataTable
     Dim thrScraping As Thread
 
     Public Sub New()
@@ -179,7 +178,7 @@ Public Class frmscrapping
                 strInputdata = aryInput(0)
                 If strInputdata.Equals("") = False Then
                     strInputdata = strInputdata.Replace("~~", "*").Trim
-                    strInputdata = strInputdata.Replace(Chr(34), "").Trim
+                    strInputdata = strInputdata.Replace(ControlChars.Quote, "").Trim
                     ' Duplicate keywords are skipped, compared once cleaned. The first occurrence
                     ' wins and file order is kept.
                     If Not GeneralCrawlingVariable.arrTotalProcessedKeyword.Contains(strInputdata) Then
@@ -342,15 +341,15 @@ Public Class frmscrapping
     ''' 9:05:07 gives "RESULT_3_2_&lt;year&gt;_9_5_7.csv".
     ''' </summary>
     Public Function ForOutPutFile()
-        Dim OutPuterrorFilePath As String
+        Dim strOutputFilePath As String
         If Me.txtoutputfilepath.Text = "" Then
-            Dim strFolderNamePath As String = "RESULT_" & DateTime.Now.Month.ToString & "_" & DateTime.Now.Day & "_" & DateTime.Now.Year & "_" & DateTime.Now.Hour.ToString & "_" & DateTime.Now.Minute.ToString & "_" & DateTime.Now.Second.ToString
-            OutPuterrorFilePath = System.Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Amazon Product Scraper\Output\" & strFolderNamePath & ".csv"
+            Dim strFileName As String = "RESULT_" & DateTime.Now.Month.ToString & "_" & DateTime.Now.Day & "_" & DateTime.Now.Year & "_" & DateTime.Now.Hour.ToString & "_" & DateTime.Now.Minute.ToString & "_" & DateTime.Now.Second.ToString
+            strOutputFilePath = System.Environment.GetFolderPath(Environment.SpecialFolder.Personal) & "\Amazon Product Scraper\Output\" & strFileName & ".csv"
         Else
-            Dim strFolderNamePath As String = "RESULT_" & DateTime.Now.Month.ToString & "_" & DateTime.Now.Day & "_" & DateTime.Now.Year & "_" & DateTime.Now.Hour.ToString & "_" & DateTime.Now.Minute.ToString & "_" & DateTime.Now.Second.ToString
-            OutPuterrorFilePath = txtoutputfilepath.Text & "\" & strFolderNamePath & ".csv"
+            Dim strFileName As String = "RESULT_" & DateTime.Now.Month.ToString & "_" & DateTime.Now.Day & "_" & DateTime.Now.Year & "_" & DateTime.Now.Hour.ToString & "_" & DateTime.Now.Minute.ToString & "_" & DateTime.Now.Second.ToString
+            strOutputFilePath = txtoutputfilepath.Text & "\" & strFileName & ".csv"
         End If
-        GeneralCrawlingVariable._strOutPutpath = OutPuterrorFilePath
+        GeneralCrawlingVariable._strOutPutpath = strOutputFilePath
     End Function
 
     Private Sub timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles timer1.Tick
@@ -375,10 +374,7 @@ Public Class frmscrapping
                     thr.Start()
                     Me.sendmailNow = False
                 End If
-                Dim dtend As Date = datstarttime
-                Dim dtStop As Date = Date.Now
-                span = dtStop.Subtract(dtend)
-                strtimeduration = ""
+                span = Date.Now.Subtract(datstarttime)
                 ' Hours come from truncated TotalHours, so runs over a day keep counting, as in
                 ' 26:5:3. Minutes and seconds are not zero-padded, so 1 h 5 min 3 s shows as
                 ' 1:5:3.
@@ -400,7 +396,7 @@ Public Class frmscrapping
 
                 Me.lbltimeduration.Text = strtimeduration
                 strtemp = GeneralCrawlingVariable.getStatus_process()
-                strApplicatiopstatusurl = GeneralCrawlingVariable.getStatus_processurl()
+                strApplicationStatusUrl = GeneralCrawlingVariable.getStatus_processurl()
                 strRecordCount = ""
                 strProcessUrl = ""
                 strProcessUrlCount = ""
@@ -410,16 +406,16 @@ Public Class frmscrapping
                     ' 40 URLs. If "TotalProcessed:" is missing, IndexOf gives -1, Substring
                     ' throws, and the Catch below logs it.
                     If strtemp.IndexOf("TotalRecordCount:") <> -1 Then
-                        strRecordCount = strtemp.Substring(strtemp.IndexOf("TotalRecordCount:") + CType("TotalRecordCount:", String).Length).Trim()
+                        strRecordCount = strtemp.Substring(strtemp.IndexOf("TotalRecordCount:") + "TotalRecordCount:".Length).Trim()
                         strRecordCount = strRecordCount.Substring(0, strRecordCount.IndexOf("TotalProcessed:")).Trim()
-                        strProcessUrlCount = strtemp.Substring(strtemp.IndexOf("TotalProcessed:") + CType("TotalProcessed:", String).Length).Trim()
+                        strProcessUrlCount = strtemp.Substring(strtemp.IndexOf("TotalProcessed:") + "TotalProcessed:".Length).Trim()
                     End If
                     Me.lblCounter.Text = strRecordCount
                     Me.lblurlcount.Text = strProcessUrlCount
                 End If
 
-                If Not String.IsNullOrEmpty(strApplicatiopstatusurl) Then
-                    Me.strProcessUrl = strApplicatiopstatusurl
+                If Not String.IsNullOrEmpty(strApplicationStatusUrl) Then
+                    Me.strProcessUrl = strApplicationStatusUrl
                     ' Completion is detected by an exact substring match on this text. The record
                     ' queue below is still drained on this tick, so the last rows reach the grid.
                     If strProcessUrl.Contains("All Keywords Process Completed SuccessFully.") = True Then
@@ -477,7 +473,7 @@ Public Class frmscrapping
 
             Catch ex As Exception
                 ' The error is logged with its stack trace, and the next tick runs as usual.
-                ViewMessage("Error occurs on beta6 Timertick function : " & ex.StackTrace)
+                ViewMessage("Error occurs on Timertick function : " & ex.StackTrace)
 
             End Try
         End SyncLock
@@ -493,57 +489,44 @@ Public Class frmscrapping
 
     Public Sub send_mail()
         Try
-            Dim mailTo, mailTo1, mailCC, maiFrom As String
+            Dim mailTo, mailTo1, mailCC, mailFrom As String
             mailTo = System.Configuration.ConfigurationSettings.AppSettings("mailTo")
             mailTo1 = System.Configuration.ConfigurationSettings.AppSettings("mailTo1")
             mailCC = System.Configuration.ConfigurationSettings.AppSettings("mailCC")
-            maiFrom = System.Configuration.ConfigurationSettings.AppSettings("maiFrom")
+            mailFrom = System.Configuration.ConfigurationSettings.AppSettings("maiFrom")
 
-            Dim mess, mess1, mailSub, mailbody, mailfrom_name, SmtpClientid, mailFromId, mailCCId As String
+            Dim mailSub, mailbody, strSmtpServer As String
             Dim oSmtp As System.Net.Mail.SmtpClient
-            mess = Nothing
-            mess1 = Nothing
-            mailFromId = Nothing
-            mailfrom_name = Nothing
-            mailSub = Nothing
-            mailbody = Nothing
-            SmtpClientid = Nothing
-            mailCCId = Nothing
-            mess = "Please find new data for Northwind Services from attachment"
-            mess1 = mailTo
-            mailCCId = mailCC
-            mailFromId = maiFrom
             mailSub = "Amazon Product Scraper Log File"
             mailbody = "Please find Amazon Product Scraper Application Log File from Attachment"
-            SmtpClientid = System.Configuration.ConfigurationSettings.AppSettings("smtpserver")
-            Dim mmail As New System.Net.Mail.MailMessage(mailFromId, mess1, mailSub, mailbody)
+            strSmtpServer = System.Configuration.ConfigurationSettings.AppSettings("smtpserver")
+            Dim mmail As New System.Net.Mail.MailMessage(mailFrom, mailTo, mailSub, mailbody)
             ' If mailTo1 or mailCC is empty or missing, Add throws. The outer Catch then shows the
             ' settings message.
             mmail.To.Add(mailTo1)
-            mmail.CC.Add(mailCCId)
-            Dim str_num As String
-            str_num = Date.Now.Second & "_" & Date.Now.Millisecond
+            mmail.CC.Add(mailCC)
+            Dim strCopySuffix As String
+            strCopySuffix = Date.Now.Second & "_" & Date.Now.Millisecond
             If System.IO.File.Exists(GeneralCrawlingVariable._strLogpath) Then
                 ' The log is copied to a new name such as "Log_File_x7_250_Copy.txt" for seconds 7
                 ' and 250 ms, and the copy is attached. The original log can then keep being
                 ' appended. The copy is deleted only after a successful send and stays on disk if
                 ' sending fails.
-                File.Copy(GeneralCrawlingVariable._strLogpath, GeneralCrawlingVariable._strLogpath.Replace(".txt", str_num & "_Copy.txt").Trim)
+                File.Copy(GeneralCrawlingVariable._strLogpath, GeneralCrawlingVariable._strLogpath.Replace(".txt", strCopySuffix & "_Copy.txt").Trim)
 
-                Dim Atc As New System.Net.Mail.Attachment(GeneralCrawlingVariable._strLogpath.Replace(".txt", str_num & "_Copy.txt").Trim)
+                Dim Atc As New System.Net.Mail.Attachment(GeneralCrawlingVariable._strLogpath.Replace(".txt", strCopySuffix & "_Copy.txt").Trim)
                 mmail.Attachments.Add(Atc)
             Else
                 ' Without a log file there is nothing to attach, and the method returns with no
                 ' message.
                 Exit Sub
             End If
-            Dim ia As Integer
-            ia = CType(0, Integer)
+            Dim intPort As Integer = 0
             Dim strport As String
             strport = System.Configuration.ConfigurationSettings.AppSettings("port")
-            ' If the port setting does not parse, ia stays 0.
-            Integer.TryParse(strport, ia)
-            oSmtp = New System.Net.Mail.SmtpClient(SmtpClientid, ia)
+            ' If the port setting does not parse, intPort stays 0.
+            Integer.TryParse(strport, intPort)
+            oSmtp = New System.Net.Mail.SmtpClient(strSmtpServer, intPort)
             ' The mail is sent with the current Windows user's credentials.
             oSmtp.Credentials = System.Net.CredentialCache.DefaultNetworkCredentials
             Try
@@ -552,7 +535,7 @@ Public Class frmscrapping
                 mmail.Dispose()
                 MessageBox.Show("LogFile Successfully Send")
                 Try
-                    File.Delete(GeneralCrawlingVariable._strLogpath.Replace(".txt", str_num & "_Copy.txt").Trim)
+                    File.Delete(GeneralCrawlingVariable._strLogpath.Replace(".txt", strCopySuffix & "_Copy.txt").Trim)
                 Catch ex As Exception
                 End Try
             Catch ex As Exception
@@ -657,9 +640,9 @@ Public Class frmscrapping
                 Me.Panel5.Visible = True
                 Me.txtLog.Text = "Please wait, Application Processing for Collect Keywords from Input file."
                 Me.txtCsvInput.Text = objcsvfile.FileName
-                Dim objstramreader As StreamReader = New StreamReader(Me.txtCsvInput.Text.ToString())
-                Dim str_inputData As String = objstramreader.ReadToEnd()
-                objstramreader.Close()
+                Dim objStreamReader As StreamReader = New StreamReader(Me.txtCsvInput.Text)
+                Dim str_inputData As String = objStreamReader.ReadToEnd()
+                objStreamReader.Close()
 
                 ' A literal "*" in the file is turned into "~~" first, because "*" is then used as
                 ' the line separator. FillKeywordData turns "~~" back into "*". For example, "a*b"

@@ -16,7 +16,7 @@ Public Class frmsetting
 
     Private Sub btnsavesetting_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnsavesetting.Click
         '**** Fill all the parmeters while we click on save setting buttons
-        Dim strProxySetting, strDebug, strTitle, strDesc, strSeller, strSellerPrice, strModelNo As String
+        Dim strDebug, strTitle, strDesc, strSeller, strSellerPrice, strModelNo As String
 
         Dim strXMLpath As String = GeneralCrawlingVariable._strXMLpath
         Dim strUseProxy, strProxyPath, strProxyUsername, strProxyPass, strDelay As String
@@ -131,14 +131,12 @@ Public Class frmsetting
 
 
         Dim xdoc As New XmlDocument
-        Dim strXMLpath, strProxySetting, strDebug, strTitle, strDesc, strSeller, strSellerPrice, strModelNo As String
+        Dim strXMLpath, strDebug, strTitle, strDesc, strSeller, strSellerPrice, strModelNo As String
         strXMLpath = BussinessLayer.GeneralCrawlingVariable._strXMLpath
 
         ' The file must exist and hold a Setting element with every attribute below. A missing one
         ' gives Nothing and .Value throws.
         xdoc.Load(strXMLpath)
-
-        Dim nodelist As XmlNodeList = xdoc.GetElementsByTagName("Setting")
 
         Dim strUseProxy, strProxyPath, strProxyUsername, strProxyPass, strDelay As String
 
@@ -186,7 +184,7 @@ Public Class frmsetting
         If strDelay <> "" Then
             ' Delay must be "" or an integer from 1 to 59, because the list holds 60 items. Other
             ' text makes Convert or SelectedIndex throw.
-            cmbsecond.SelectedIndex = Convert.ToInt32(strDelay.ToString())
+            cmbsecond.SelectedIndex = Convert.ToInt32(strDelay)
         ElseIf strDelay = "" Then
             cmbsecond.SelectedIndex = 0
         End If
