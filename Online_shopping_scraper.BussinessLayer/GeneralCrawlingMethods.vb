@@ -586,7 +586,7 @@ Public Class GeneralCrawlingMethods
 
     End Function
     ''' <summary>
-    ''' FindLink() used to get list of link from html code using patern 
+    ''' FindLink() used to get list of link from html code using pattern 
     ''' </summary>
     ''' <param name="source">takes html code</param>
     ''' <param name="strPattern">takes pattern to find link</param>
